@@ -1,0 +1,97 @@
+Option Strict Off
+Option Explicit On
+
+Imports PCStitchFuncs
+Public Class frmScanFile
+    Inherits System.Windows.Forms.Form
+    ''' <summary>
+    ''' This class only ever sets Canceled to True; callers check it after the dialog hides.
+    ''' </summary>
+    Public Canceled As Boolean = False
+    Private _rasterTwain As LTRASTERTWAINLib.LEADRasterTwainClass = New LTRASTERTWAINLib.LEADRasterTwainClass()
+
+    Public Sub New()
+        InitializeComponent()
+        AddHandler cmdAcquire.Click, AddressOf cmdAcquire_Click
+    End Sub
+
+    Private Sub frmScanFile_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        _rasterTwain.EndSession()
+    End Sub
+
+    ''' <summary>
+    ''' The TWAIN session is bound to this window's handle and opened before sources are listed;
+    ''' FormClosed ends it.
+    ''' </summary>
+    Private Sub frmScanFile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Initialize our TWAIN session   
+        _rasterTwain.InitSession(Me.Handle.ToInt32)
+
+        LoadSources()
+    End Sub
+
+    Private intTwainSourceCount As Integer = 0
+
+
+    ''' <summary>
+    ''' The skin is reapplied on every show, because the dialog is hidden rather than closed.
+    ''' </summary>
+    Private Sub frmScanFile_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        If Me.Visible Then
+            SkinChanged()
+        End If
+    End Sub
+
+    Public Sub SkinChanged()
+        PCSSkinFormVisibleChange(Me)
+    End Sub
+
+    ''' <summary>
+    ''' A zero handle leaves the current raster unchanged. On error Canceled is set before hiding.
+    ''' </summary>
+    Public Sub AcquireBitmap(ByVal pBitmap As Integer)
+        On Error GoTo ErrorHandler
+        If pBitmap Then lpicImage.Raster.Bitmap = pBitmap
+        Me.Hide()
+        Exit Sub
+ErrorHandler:
+        Canceled = True
+        PCStitchError(Err, "")
+        Me.Hide()
+    End Sub
+
+    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+        Canceled = True
+        Me.Hide()
+    End Sub
+
+    Public Sub ScanWIAFile()
+        Dim DeviceMan As New WIA.DeviceManagerClass()
+        Dim commonDialog As WIA.CommonDialogClass = New WIA.CommonDialogClass()
+        Dim var As WIA.ImageFile
+        Dim IO As New LTRASTERIOLib.LEADRasterIOClass
+        On Error GoTo ErrorHandler
+
+        var = commonDialog.ShowAcquireImage(WIA.WiaDeviceType.UnspecifiedDeviceType, WIA.WiaImageIntent.UnspecifiedIntent, WIA.WiaImageBias.MaximizeQuality, "{00000000-0000-0000-0000-000000000000}", True, True, False)
+        If Not var Is Nothing Then
+            ' GetTempFileName creates the file, so it is removed first and SaveFile writes to a
+            ' path that does not yet exist.
+            Dim strFileName As String = System.IO.Path.GetTempFileName()
+            Kill(strFileName)
+            var.SaveFile(strFileName)
+            Dim Success As Integer = IO.Load(lpicImage.Raster, strFileName, 24, 1, 1)
+            Kill(strFileName)
+        Else
+            ' Nothing returned means the WIA dialog was closed without scanning.
+            Canceled = True
+            Me.Hide()
+        End If
+        Exit Sub
+
+ErrorHandler:
+        Canceled = True
+        PCStitchError(Err, "")
+        Me.Hide()
+    End Sub
+
+End Class
