@@ -32,6 +32,14 @@ Public Class frmScanFile
 
     Private intTwainSourceCount As Integer = 0
 
+    Private Sub LoadSources()
+        For Each lSource As String In _rasterTwain.GetSources()
+            cmbSource.Items.Add(lSource)
+            intTwainSourceCount += 1
+        Next
+        cmbSource.Items.Add("WIA")
+        cmbSource.SelectedIndex = 0
+    End Sub
 
     ''' <summary>
     ''' The skin is reapplied on every show, because the dialog is hidden rather than closed.
@@ -58,6 +66,15 @@ ErrorHandler:
         Canceled = True
         PCStitchError(Err, "")
         Me.Hide()
+    End Sub
+
+    Private Sub cmdAcquire_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If cmbSource.SelectedIndex < intTwainSourceCount Then
+            AcquireBitmap(_rasterTwain.Acquire(cmbSource.Text))
+        Else
+            ScanWIAFile()
+            Me.Hide()
+        End If
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click

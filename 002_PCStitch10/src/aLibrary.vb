@@ -1,0 +1,5 @@
+''' <summary>
+''' A library of patterns. Only the type is needed so far.
+''' </summary>
+Public Class aLibrary
+End Class
