@@ -44,7 +44,16 @@ Module PCStitchExecute
     End Sub
 
     Public Sub FixAppFocus()
-        If gfrmMainForm IsNot Nothing AndAlso gfrmMainForm.Visible Then gfrmMainForm.Activate()
+        ' The last dialog still open takes the focus, else the main window. It is enabled too:
+        ' Mono leaves the owner of a dialog that ended by hiding itself disabled.
+        Dim lTarget As Form = gfrmMainForm
+        For Each lForm As Form In Application.OpenForms
+            If lForm.Visible AndAlso lForm.Modal Then lTarget = lForm
+        Next
+        If lTarget IsNot Nothing AndAlso lTarget.Visible Then
+            lTarget.Enabled = True
+            lTarget.Activate()
+        End If
     End Sub
 
     ''' <summary>

@@ -731,12 +731,9 @@ Partial Public Class frmExport
     ''' replaced. Setting Rtf throws if strRTF is not valid RTF.
     ''' </summary>
     Public Sub CombineRTF(ByVal rtDest As RichTextBox, ByVal strRTF As String)
-        Dim rtf As New RichTextBox
-        rtf.Rtf = strRTF
-        rtf.SelectAll()
-        rtf.Copy()
         rtDest.SelectionStart = Len(rtDest.Text)
-        rtDest.Paste()
+        ' Mono's Paste fails on the RTF it copied itself, so the RTF goes in as the selection's.
+        rtDest.SelectedRtf = strRTF
     End Sub
     Public Sub ExportNotes(ByVal rtf1 As RichTextBox, ByVal fntRegular As Font, ByVal fntBold As Font)
         If gActivePattern.theNotes.Count <= 0 Then Exit Sub

@@ -21,7 +21,7 @@ Public Class frmFlossListProperties
         Text = Language.CLang("Floss List Properties")
         FormBorderStyle = FormBorderStyle.FixedDialog
         MinimizeBox = False : MaximizeBox = False : ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
+        StartPosition = FormStartPosition.CenterScreen
         ClientSize = New Size(320, 130)
         For i As Integer = 0 To 2
             Controls.Add(New Label With {.Text = Language.CLang(lLabels(i)), .Location = New Point(12, 15 + i * 28), .AutoSize = True})
@@ -69,6 +69,6 @@ Public Class frmFlossListProperties
         If CreateNew Then theList.SaveToFile("")
         ListKey = theList.Key
         Cancel = False
-        Hide()
+        DialogResult = DialogResult.OK
     End Sub
 End Class

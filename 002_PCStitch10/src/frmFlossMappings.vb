@@ -8,23 +8,28 @@ Public Class frmFlossMappings
     Public srcList As ColorList
     Friend WithEvents cmbTarget As New ComboBox
     Friend lvMap As New ListView
+    Private btnClose As New Button
 
     Public Sub New()
         Text = Language.CLang("Floss Mappings")
         MinimizeBox = False : ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
+        StartPosition = FormStartPosition.CenterScreen
         ClientSize = New Size(520, 400)
         Controls.Add(New Label With {.Text = Language.CLang("Map to:"), .Location = New Point(12, 15), .AutoSize = True})
         cmbTarget.DropDownStyle = ComboBoxStyle.DropDownList
         cmbTarget.SetBounds(80, 12, 250, 21)
-        lvMap.SetBounds(12, 44, 496, 344)
+        lvMap.SetBounds(12, 44, 496, 315)
         lvMap.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
         lvMap.View = View.Details
         lvMap.FullRowSelect = True
         For Each lCol As String In {"ID", "Description", "", "Closest ID", "Description", ""}
             lvMap.Columns.Add(Language.CLang(lCol), If(lCol = "", 40, If(lCol.EndsWith("ID"), 70, 110)))
         Next
-        Controls.AddRange(New Control() {cmbTarget, lvMap})
+        btnClose.Text = Language.CLang("Close") : btnClose.SetBounds(433, 367, 75, 23)
+        btnClose.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
+        btnClose.DialogResult = DialogResult.Cancel
+        CancelButton = btnClose
+        Controls.AddRange(New Control() {cmbTarget, lvMap, btnClose})
     End Sub
 
     Private Sub frmFlossMappings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load

@@ -20,13 +20,20 @@ Public Class pnlAvailList
         ReloadAvList()
     End Sub
 
+    ''' <summary>
+    ''' The panel sorts its own copy of the list, so the editor's order is left alone.
+    ''' </summary>
     Public Sub ReloadAvList()
+        Dim lList As ColorList
+
         If gFlossLists Is Nothing Then Exit Sub
+        lList = gFlossLists.GetColorList(GetOption(PCSPanels.AvailList, "DefaultType", "DMC").theString)
+        If lList IsNot Nothing Then lList = New ColorList With {.Key = lList.Key, .Description = lList.Description, .Flosses = New List(Of Floss)(lList.Flosses)}
         ucAvList.ListStyle = GetOption(PCSPanels.AvailList, "ListStyle", 1).theNumber
         ucAvList.SortBy(GetOption(PCSPanels.AvailList, "SortType", 0).theNumber)
-        ucAvList.theColorList = gFlossLists.GetColorList(GetOption(PCSPanels.AvailList, "DefaultType", "DMC").theString)
+        ucAvList.theColorList = lList
         ucAvList.SelectedIndex = -1
-        lblTitle.Text = If(ucAvList.theColorList Is Nothing, "", ucAvList.theColorList.Description)
+        lblTitle.Text = If(lList Is Nothing, "", lList.Description)
         ucAvList.RefreshDisplay()
     End Sub
 End Class

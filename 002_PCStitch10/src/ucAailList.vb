@@ -88,12 +88,19 @@ Public Class ucAailList
             Select Case key
                 Case 0 : l = l.OrderBy(Function(f) IDNumber(f.ManufacturerID)).ThenBy(Function(f) f.ManufacturerID, StringComparer.OrdinalIgnoreCase)
                 Case 1 : l = l.OrderBy(Function(f) f.Description, StringComparer.CurrentCultureIgnoreCase)
-                Case 2 : l = l.OrderBy(Function(f) If(f.Color.GetSaturation < 0.1, -1.0F, f.Color.GetHue)).ThenBy(Function(f) f.Color.GetBrightness)
+                Case 2 : l = l.OrderBy(Function(f) If(IsGray(f.Color), -1.0F, f.Color.GetHue)).ThenBy(Function(f) f.Color.GetBrightness)
             End Select
             mColorList.Flosses = l.ToList
         End If
         RefreshDisplay()
     End Sub
+
+    ''' <summary>
+    ''' Greys (and near-whites) sort ahead of the hues, dark to light.
+    ''' </summary>
+    Private Shared Function IsGray(ByVal c As Color) As Boolean
+        Return Math.Max(c.R, Math.Max(c.G, c.B)) - Math.Min(c.R, Math.Min(c.G, c.B)) < 24
+    End Function
 
     ''' <summary>
     ''' Numeric IDs sort by value, ahead of IDs such as "Ecru".
@@ -125,8 +132,10 @@ Public Class ucAailList
                     TextRenderer.DrawText(e.Graphics, lText, Font, Rectangle.Inflate(r, -3, 0), If(lFloss.Color.GetBrightness >= 0.5, Color.Black, Color.White), TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis Or If(mListStyle = 1, TextFormatFlags.HorizontalCenter, TextFormatFlags.Left))
                 End If
                 If i = SelectedIndex Then
-                    e.Graphics.DrawRectangle(SystemPens.Highlight, r.X, r.Y, r.Width - 1, r.Height - 1)
-                    e.Graphics.DrawRectangle(SystemPens.HighlightText, r.X + 1, r.Y + 1, r.Width - 3, r.Height - 3)
+                    Using p As New Pen(SystemColors.Highlight, 2)
+                        e.Graphics.DrawRectangle(p, r.X + 1, r.Y + 1, r.Width - 2, r.Height - 2)
+                    End Using
+                    e.Graphics.DrawRectangle(SystemPens.HighlightText, r.X + 2, r.Y + 2, r.Width - 5, r.Height - 5)
                 ElseIf i = mOverIndex Then
                     e.Graphics.DrawRectangle(SystemPens.ControlDark, r.X, r.Y, r.Width - 1, r.Height - 1)
                 End If

@@ -12,7 +12,10 @@ Public Module DialogDriver
                                Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso Not seen.Contains(x))
                                If f Is Nothing Then Return
                                seen.Add(f)
-                               pending.Dequeue()(f)
+                               ' Posted rather than run here, so the timer keeps ticking for a dialog the
+                               ' answer itself opens.
+                               Dim lAnswer As Action(Of Form) = pending.Dequeue()
+                               f.BeginInvoke(New Action(Sub() lAnswer(f)))
                            End Sub
         t.Start()
         Try

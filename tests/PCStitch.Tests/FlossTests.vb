@@ -48,22 +48,27 @@ Public Class FlossTests
     End Function
 
     <Test> Public Sub EditorAddsFlossAndSavesOnClose()
-        Dim f As New PCStitch_10.frmFlossEditor
-        Dim lAsked As String = ""
-        f.Show()
-        Assert.That(Ctl(Of ComboBox)(f, "cmbFlossList").Text, [Is].EqualTo("Acme Floss"))
-        DialogDriver.Answer(Sub() DialogDriver.Click(f, "Add Floss..."),
-                            Sub(d As Form)
-                                Ctl(Of TextBox)(d, "txtManufacturerID").Text = "7"
-                                Ctl(Of TextBox)(d, "txtDescription").Text = "Lime"
-                                Ctl(Of PictureBox)(d, "pictheColor").BackColor = Color.FromArgb(0, 255, 0)
-                                DialogDriver.Click(d, "OK")
-                            End Sub)
-        Assert.That(Ids(Lists.GetColorList("AAA")), [Is].EqualTo("1,2,7,10"), "added, in ID order")
-        DialogDriver.Answer(Sub() f.Close(), Sub(m As Form)
-                                                 lAsked = MsgText(m)
-                                                 DialogDriver.Click(m, "Yes")
-                                             End Sub)
+        Dim lAsked As String = "", lIds As String = ""
+        Using f As New PCStitch_10.frmFlossEditor
+            DialogDriver.Answer(Sub() ShowPCSDialog(f),
+                                Sub(ed As Form)
+                                    Assert.That(Ctl(Of ComboBox)(ed, "cmbFlossList").Text, [Is].EqualTo("Acme Floss"))
+                                    DialogDriver.Click(ed, "Add Floss...")
+                                    lIds = Ids(Lists.GetColorList("AAA"))
+                                    ed.Close()
+                                End Sub,
+                                Sub(d As Form)
+                                    Ctl(Of TextBox)(d, "txtManufacturerID").Text = "7"
+                                    Ctl(Of TextBox)(d, "txtDescription").Text = "Lime"
+                                    Ctl(Of PictureBox)(d, "pictheColor").BackColor = Color.FromArgb(0, 255, 0)
+                                    DialogDriver.Click(d, "OK")
+                                End Sub,
+                                Sub(m As Form)
+                                    lAsked = MsgText(m)
+                                    DialogDriver.Click(m, "Yes")
+                                End Sub)
+        End Using
+        Assert.That(lIds, [Is].EqualTo("1,2,7,10"), "added, in ID order")
         Assert.That(lAsked, Does.Contain("Acme Floss"))
         Dim l As New PCStitch_10.ColorList
         l.LoadFromFile(ListFile("AAA"))
@@ -75,32 +80,33 @@ Public Class FlossTests
     End Sub
 
     <Test> Public Sub DetailsDialogChecksEmptyFields()
-        Dim d As New PCStitch_10.frmFlossDetails With {.AddNew = True, .theList = Lists.GetColorList("AAA")}
-        Dim lTexts As New List(Of String), lOpen As New List(Of Boolean)
-        DialogDriver.Answer(Sub() d.ShowDialog(),
-                            Sub(x As Form)
-                                Ctl(Of TextBox)(x, "txtManufacturerID").Text = "8"
-                                DialogDriver.Click(x, "OK")
-                                lOpen.Add(x.Visible)
-                                Ctl(Of TextBox)(x, "txtManufacturerID").Text = " "
-                                Ctl(Of TextBox)(x, "txtDescription").Text = "Pink"
-                                DialogDriver.Click(x, "OK")
-                                lOpen.Add(x.Visible)
-                                DialogDriver.Click(x, "Cancel")
-                            End Sub,
-                            Sub(m As Form)
-                                lTexts.Add(MsgText(m))
-                                DialogDriver.Click(m, "OK")
-                            End Sub,
-                            Sub(m As Form)
-                                lTexts.Add(MsgText(m))
-                                DialogDriver.Click(m, "OK")
-                            End Sub)
-        Assert.That(lTexts(0), Does.Contain("description"))
-        Assert.That(lTexts(1), Does.Contain("ID"))
-        Assert.That(lOpen, [Is].EqualTo({True, True}), "the dialog stays open")
-        Assert.That(d.Cancel, [Is].True)
-        Assert.That(Lists.GetColorList("AAA").Count, [Is].EqualTo(3))
+        Using d As New PCStitch_10.frmFlossDetails With {.AddNew = True, .theList = Lists.GetColorList("AAA")}
+            Dim lTexts As New List(Of String), lOpen As New List(Of Boolean)
+            DialogDriver.Answer(Sub() d.ShowDialog(),
+                                Sub(x As Form)
+                                    Ctl(Of TextBox)(x, "txtManufacturerID").Text = "8"
+                                    DialogDriver.Click(x, "OK")
+                                    lOpen.Add(x.Visible)
+                                    Ctl(Of TextBox)(x, "txtManufacturerID").Text = " "
+                                    Ctl(Of TextBox)(x, "txtDescription").Text = "Pink"
+                                    DialogDriver.Click(x, "OK")
+                                    lOpen.Add(x.Visible)
+                                    DialogDriver.Click(x, "Cancel")
+                                End Sub,
+                                Sub(m As Form)
+                                    lTexts.Add(MsgText(m))
+                                    DialogDriver.Click(m, "OK")
+                                End Sub,
+                                Sub(m As Form)
+                                    lTexts.Add(MsgText(m))
+                                    DialogDriver.Click(m, "OK")
+                                End Sub)
+            Assert.That(lTexts(0), Does.Contain("description"))
+            Assert.That(lTexts(1), Does.Contain("ID"))
+            Assert.That(lOpen, [Is].EqualTo({True, True}), "the dialog stays open")
+            Assert.That(d.Cancel, [Is].True)
+            Assert.That(Lists.GetColorList("AAA").Count, [Is].EqualTo(3))
+        End Using
     End Sub
 
     <Test> Public Sub SortsByIDDescriptionAndColour()

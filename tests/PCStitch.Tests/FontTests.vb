@@ -15,6 +15,12 @@ Public Class FontTests
         Return f
     End Function
 
+    Private Shared Sub ShowAndDispose(ByVal f As Form)
+        Using f
+            PCStitch_10.PCStitchForms.ShowPCSDialog(f)
+        End Using
+    End Sub
+
     <Test> Public Sub SelectFont_ListsTheFolder_OkSetsTheRunsFont_AndReopeningPreselectsIt()
         Dim lDir As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "pcsfonts" & Guid.NewGuid.ToString("N"))
         System.IO.Directory.CreateDirectory(lDir)
@@ -27,7 +33,7 @@ Public Class FontTests
         Try
             PCStitch_10.Main.gActivePattern = New PCStitch_10.aPattern
             Dim lItems As New List(Of String), lFirst As String = "", lReopened As String = ""
-            DialogDriver.Answer(Sub() PCStitch_10.PCStitchForms.ShowPCSDialog(New PCStitch_10.frmSelectFont),
+            DialogDriver.Answer(Sub() ShowAndDispose(New PCStitch_10.frmSelectFont),
                                 Sub(d As Form)
                                     Dim cmb As ComboBox = CType(d.Controls("cmbStitchedFont"), ComboBox)
                                     lItems.AddRange(cmb.Items.Cast(Of String)())
@@ -38,7 +44,7 @@ Public Class FontTests
             Assert.That(lItems, [Is].EquivalentTo({"Alpha", "Beta"}))
             Assert.That(lFirst, [Is].Not.Empty, "with no run and no default font, the first font is preselected")
             Assert.That(PCStitch_10.Main.gActivePattern.ActiveTextRun.StitchedFontFileNameWithoutExtension, [Is].EqualTo("Beta"))
-            DialogDriver.Answer(Sub() PCStitch_10.PCStitchForms.ShowPCSDialog(New PCStitch_10.frmSelectFont),
+            DialogDriver.Answer(Sub() ShowAndDispose(New PCStitch_10.frmSelectFont),
                                 Sub(d As Form)
                                     lReopened = d.Controls("cmbStitchedFont").Text
                                     d.Close()
@@ -84,7 +90,7 @@ Public Class FontTests
         p.Security.ROPword = "secret"
         p.Security.IsReadOnly = True
         PCStitch_10.Main.gActivePattern = p
-        DialogDriver.Answer(Sub() PCStitch_10.PCStitchForms.ShowPCSDialog(New PCStitch_10.frmDebugMark),
+        DialogDriver.Answer(Sub() ShowAndDispose(New PCStitch_10.frmDebugMark),
                             Sub(d As Form)
                                 DialogDriver.Click(d, "Clear Security")
                                 DialogDriver.Click(d, "Clear Read Only")
