@@ -726,9 +726,8 @@ Partial Public Class frmExport
         rt.SelectionFont = fnt
     End Sub
     ''' <summary>
-    ''' The RTF is loaded into a scratch box and pasted at the end of rtDest so it keeps its own
-    ''' formatting. Copy and Paste go through the system clipboard, so its previous contents are
-    ''' replaced. Setting Rtf throws if strRTF is not valid RTF.
+    ''' The RTF goes in at the end of rtDest so it keeps its own formatting. Setting the RTF throws
+    ''' if strRTF is not valid RTF.
     ''' </summary>
     Public Sub CombineRTF(ByVal rtDest As RichTextBox, ByVal strRTF As String)
         rtDest.SelectionStart = Len(rtDest.Text)
