@@ -624,7 +624,7 @@ Partial Public Class frmExport
         Dim lResult As System.Windows.Forms.DialogResult
         lResult = PCStitchForms.ShowPCSDialog(SaveFileDialog1)
         If lResult = Windows.Forms.DialogResult.OK Then
-            rtf1.SaveFile(SaveFileDialog1.FileName)
+            rtf1.SaveFile(SaveFileDialog1.FileName, RichTextBoxStreamType.RichText)
         End If
         SaveFileDialog1.Dispose()
     End Sub

@@ -20,6 +20,11 @@ Public Class frmFlossDetails
         End If
     End Sub
 
+    ' The dialog saves its custom colors when it is disposed, and it is not in components.
+    Private Sub frmFlossDetails_FormClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosed, Me.Disposed
+        MrColorDialog1.Dispose()
+    End Sub
+
     Private Sub frmFlossDetails_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.HelpProvider1.HelpNamespace = PCSHelp.HELP_FILE
         Me.HelpProvider1.SetHelpKeyword(Me, "Adding_and_Changing_Flosses.htm")

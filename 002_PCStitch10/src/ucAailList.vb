@@ -69,6 +69,7 @@ Public Class ucAailList
         Dim lCount As Integer = 0
 
         If mColorList IsNot Nothing Then lCount = mColorList.Count
+        If SelectedIndex >= lCount Then SelectedIndex = -1
         AutoScrollMinSize = New Size(0, ((lCount + Columns() - 1) \ Columns()) * CellHeight)
         Invalidate()
     End Sub

@@ -73,9 +73,13 @@ Public Class CoreTests
     End Sub
 
     <Test> Public Sub ColourDialogCustomColoursSurviveDispose()
-        Dim lFirst As New MRColorDialog
-        lFirst.CustomColors = New Integer() {255, 65280, 16711680}
-        lFirst.Dispose()
+        Dim d As New PCStitch_10.frmFlossDetails With {.AddNew = True}
+        DialogDriver.Answer(Sub() d.ShowDialog(),
+                            Sub(x As Form)
+                                d.MrColorDialog1.CustomColors = New Integer() {255, 65280, 16711680}
+                                DialogDriver.Click(x, "Cancel")
+                            End Sub)
+        d.Close() ' as the floss editor ends it
         Using lNext As New MRColorDialog
             Assert.That(lNext.CustomColors.Take(3), [Is].EqualTo({255, 65280, 16711680}))
         End Using

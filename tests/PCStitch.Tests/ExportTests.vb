@@ -122,11 +122,12 @@ Public Class ExportTests
         SetOpt(PCStitch_10.PCStitchOptions.PCSOption.UnitOfMeasure, CInt(PCStitch_10.PCSPageSetup.MeasurementType.msInches))
         PCStitch_10.Main.gActivePattern = MakePattern("Legend")
         Dim f As PCStitch_10.frmExport = Open(PCStitch_10.Main.gActivePattern)
-        Dim lFile As String = System.IO.Path.Combine(lDir, "legend.rtf")
+        Dim lFile As String = System.IO.Path.Combine(lDir, "Legend.RTF") ' the dialog's own extension
         SaveAs(f.btnSaveLegend, lFile)
         f.Close()
+        Assert.That(System.IO.File.ReadAllText(lFile), [Does].StartWith("{\rtf"))
         Using r As New RichTextBox
-            r.LoadFile(lFile)
+            r.LoadFile(lFile, RichTextBoxStreamType.RichText)
             For Each s As String In {"Title:" & vbTab & "Legend", "Author:" & vbTab & "Ann Author", "Company:" & vbTab & "Co", "Copyright:" & vbTab & "(c) 2024", "Fabric:" & vbTab & "Aida",
                                      "Grid Size:" & vbTab & "20W x 10H", "Design Area:" & vbTab & "0.53"" x 0.27""  (8 x 4 stitches)",
                                      "Legend: Stitches", "Legend: BackStitch Lines", "Instructions", "Two strands.", "Pattern Notes", "Note one."}

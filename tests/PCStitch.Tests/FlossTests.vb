@@ -143,10 +143,16 @@ Public Class FlossTests
         Dim f As New PCStitch_10.frmFlossEditor
         f.Show()
         Dim uc As PCStitch_10.ucAailList = Ctl(Of PCStitch_10.ucAailList)(f, "ucAvList")
-        GetType(Control).GetMethod("OnMouseDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(uc, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+        Dim lDown As System.Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance)
+        lDown.Invoke(uc, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
         Assert.That(uc.SelectedIndex, [Is].EqualTo(0))
         DialogDriver.Answer(Sub() DialogDriver.Click(f, "Delete Floss"), Sub(m As Form) DialogDriver.Click(m, "Yes"))
         Assert.That(Ids(Lists.GetColorList("AAA")), [Is].EqualTo("2,10"))
+        lDown.Invoke(uc, {New MouseEventArgs(MouseButtons.Left, 1, 61, 5, 0)}) ' the last cell, 56 pixels wide
+        Assert.That(uc.SelectedIndex, [Is].EqualTo(1))
+        DialogDriver.Answer(Sub() DialogDriver.Click(f, "Delete Floss"), Sub(m As Form) DialogDriver.Click(m, "Yes"))
+        Assert.That(Ids(Lists.GetColorList("AAA")), [Is].EqualTo("2"))
+        Assert.That({Ctl(Of Button)(f, "btnEditFloss").Enabled, Ctl(Of Button)(f, "btnDelFloss").Enabled}, [Is].EqualTo({False, False}), "no floss selected past the list's end")
         DialogDriver.Answer(Sub() f.Close(), Sub(m As Form) DialogDriver.Click(m, "No"))
         Assert.That(Lists.GetColorList("AAA").Count, [Is].EqualTo(3), "reverted in memory")
         Assert.That(System.IO.File.ReadAllLines(ListFile("AAA")), [Is].EqualTo(lBefore), "file untouched")
