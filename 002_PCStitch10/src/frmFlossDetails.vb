@@ -21,7 +21,7 @@ Public Class frmFlossDetails
     End Sub
 
     ' The dialog saves its custom colors when it is disposed, and it is not in components.
-    Private Sub frmFlossDetails_FormClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosed, Me.Disposed
+    Private Sub frmFlossDetails_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         MrColorDialog1.Dispose()
     End Sub
 
