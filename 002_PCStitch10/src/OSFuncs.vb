@@ -74,7 +74,7 @@ Module OSFuncs
                         Case 0
                             Return OSVersionType.Windows95
                         Case 10
-                            If (.Version.Revision.ToString() = "2222A") Then
+                            If (.Version.Build.ToString() & .ServicePack.Trim() = "2222A") Then
                                 Return OSVersionType.Windows982nd
                             Else
                                 Return OSVersionType.Windows98

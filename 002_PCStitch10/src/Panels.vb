@@ -76,6 +76,7 @@ Module Panels
         intRows = PCStitchOptions.GetOption("PaletteDisplayRows", "1").theNumber
         intRowPad = PCStitchOptions.GetOption("PaletteDisplayRowPad", "5").theNumber
         intEntrySize = PCStitchOptions.GetOption("PaletteDisplayEntrySize", "25").theNumber
+        intHeight = intRows * (intEntrySize + intRowPad)
 
         theFlossPane = theDockPanel.CreatePane(CInt(PCStitchDefines.PCSPanels.FlossPalette), 200, intHeight, DockingDirection.xtpPaneDockBottom, _
          Nothing)
@@ -156,8 +157,8 @@ Module Panels
         thePOLPane.MinTrackSize.SetSize(intWidth, intHeight)
         thePOLPane.IconId = 176
 
-        intWidth = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.POL, "Width", "208").theNumber
-        intHeight = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.POL, "Height", "100").theNumber
+        intWidth = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.Fonts, "Width", "208").theNumber
+        intHeight = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.Fonts, "Height", "100").theNumber
         theFontsPane = theDockPanel.CreatePane(CInt(PCStitchDefines.PCSPanels.Fonts), intWidth, intHeight, DockingDirection.xtpPaneDockRight, _
          Nothing)
         theFontsPane.Id = CInt(PCStitchDefines.PCSPanels.Fonts)

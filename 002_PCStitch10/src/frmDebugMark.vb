@@ -153,20 +153,22 @@ Public Class frmDebugMark
                 If (e.State And DrawItemState.Focus) <> 0 Then
                     Dim aBrush As New SolidBrush(SystemColors.Highlight)
                     g.FillRectangle(aBrush, rect.X, rect.Y, rect.Width, rect.Height)
+                    aBrush.Dispose()
+                    ' The sample index must match the item index. Only slots 0 to 2 are loaded, so an
+                    ' item added without a loaded sample would pass Nothing to DrawImage.
+                    g1.DrawImage(FontSamples(e.Index), New Point(1, 1))
                 Else
                     g.FillRectangle(Brushes.White, rect.X, rect.Y, rect.Width, rect.Height)
                 End If
                 g.DrawString(s, font, Brushes.Black, rect.X, rect.Top)
                 rect.X += 100
-                ' The sample index must match the item index. Only slots 0 to 2 are loaded, so an
-                ' item added without a loaded sample would pass Nothing to DrawImage.
-                g1.DrawImage(FontSamples(e.Index), New Point(1, 1))
             Else
                 g.FillRectangle(Brushes.White, rect.X, rect.Y, rect.Width, rect.Height)
                 g.DrawString(s, font, Brushes.Black, rect.X, rect.Top)
             End If
 
         End If
+        g1.Dispose()
     End Sub
 
     Private Sub cmbMapToFloss_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMapToFloss.SelectedIndexChanged
@@ -187,15 +189,18 @@ Public Class frmDebugMark
         FileOpen(intFileNum, "C:\tmp\SullivansFlosses.txt", OpenMode.Input, OpenAccess.Read)
         ' Each record is five comma-delimited fields in this order. A field of the wrong type or a
         ' truncated last record makes Input throw.
-        Do Until EOF(intFileNum)
-            Input(intFileNum, strCode)
-            Input(intFileNum, intOwner)
-            Input(intFileNum, intQuarters)
-            Input(intFileNum, intXWS_PCS)
-            Input(intFileNum, strLongName)
-            alist.AddFloss(strCode, strLongName, intOwner, intQuarters, intXWS_PCS)
-        Loop
-        FileClose(intFileNum)
+        Try
+            Do Until EOF(intFileNum)
+                Input(intFileNum, strCode)
+                Input(intFileNum, intOwner)
+                Input(intFileNum, intQuarters)
+                Input(intFileNum, intXWS_PCS)
+                Input(intFileNum, strLongName)
+                alist.AddFloss(strCode, strLongName, intOwner, intQuarters, intXWS_PCS)
+            Loop
+        Finally
+            FileClose(intFileNum)
+        End Try
         ' Saved once, after every record has been added.
         alist.SaveToFile("")
     End Sub

@@ -594,9 +594,8 @@ Partial Public Class frmExport
                 PCStitchError(ex, "")
             End Try
             Me.Cursor = Cursors.Default
-        Else
-            lSaveFileDialog.Dispose()
         End If
+        lSaveFileDialog.Dispose()
     End Sub
 
     ''' <summary>
@@ -627,6 +626,7 @@ Partial Public Class frmExport
             rtf1.SaveFile(SaveFileDialog1.FileName, RichTextBoxStreamType.RichText)
         End If
         SaveFileDialog1.Dispose()
+        rtf1.Dispose()
     End Sub
 
     ''' <summary>
@@ -699,7 +699,9 @@ Partial Public Class frmExport
         ' DpiX is pixels per inch, so the stops fall one inch apart: at 96 DPI they are 0, 96,
         ' 192, 288, 384 and 480. SelectAll applies them to all text written so far; instructions
         ' and notes are appended after.
-        Dim i As Integer = CType(rtf1.CreateGraphics.DpiX, Integer) 'get the current dpi setting of the screen 96 or 120 for "larger" font screens
+        Dim lDpiGraphics As Graphics = rtf1.CreateGraphics
+        Dim i As Integer = CType(lDpiGraphics.DpiX, Integer) 'get the current dpi setting of the screen 96 or 120 for "larger" font screens
+        lDpiGraphics.Dispose()
         rtf1.SelectAll()
         rtf1.SelectionTabs = New Integer() {0, 1 * i, 2 * i, 3 * i, 4 * i, 5 * i, 0}
         If gActivePattern.Instructions <> "" Then
@@ -772,6 +774,7 @@ Partial Public Class frmExport
                         ' The palette supplies the symbol font's name and style. The size comes
                         ' from the legend font so the symbols line up with the text.
                         lSymbol = New Font(lFontCopy.Name, fntRegular.Size, lFontCopy.Style)
+                        lFontCopy.Dispose()
                         If lHeaderWritten = False Then
                             AppendRTF(rtf1, strHeader & vbCrLf, fntBold)
                             lHeaderWritten = True
@@ -893,6 +896,7 @@ Partial Public Class frmExport
     ''' from picExport. Requires lExport to be set.
     ''' </summary>
     Private Sub PaintTheImage(Optional ByVal lgr As Graphics = Nothing)
+        Dim lOwnGraphics As Boolean = lgr Is Nothing
         If lgr Is Nothing Then
             lgr = Me.picExport.CreateGraphics
         End If
@@ -906,6 +910,7 @@ Partial Public Class frmExport
             lgr.DrawImage(lExport.theImage, lRect)
         End If
         lBrush.Dispose()
+        If lOwnGraphics Then lgr.Dispose()
     End Sub
 
     ''' <summary>
@@ -1138,8 +1143,8 @@ Partial Public Class frmExport
             Else
                 lRect.X = CInt(Me.txtArea1X.Value) - 1
                 lRect.Y = CInt(Me.txtArea1Y.Value) - 1
-                lRect.Width = CInt(Me.txtArea2X.Value) - lRect.X + 1
-                lRect.Height = CInt(Me.txtArea2Y.Value) - lRect.Y + 1
+                lRect.Width = CInt(Me.txtArea2X.Value) - lRect.X
+                lRect.Height = CInt(Me.txtArea2Y.Value) - lRect.Y
             End If
             Dim lExportRect As Rectangle
             lExportRect = lExport.AreaToExport()

@@ -15,7 +15,7 @@ Public Class frmFlossEditor
             Else
                 gFlossLists.GetColorList(cmbFlossList.SelectedIndex).LoadFromFile(gFlossLists.GetColorList(cmbFlossList.SelectedIndex).mFileName)
             End If
-        Else
+        ElseIf cmbFlossList.SelectedIndex <> -1 Then
             gFlossLists.GetColorList(cmbFlossList.SelectedIndex).LoadFromFile(gFlossLists.GetColorList(cmbFlossList.SelectedIndex).mFileName)
         End If
         FixAvailPanel()

@@ -87,13 +87,14 @@ ErrorHandler:
         Dim commonDialog As WIA.CommonDialogClass = New WIA.CommonDialogClass()
         Dim var As WIA.ImageFile
         Dim IO As New LTRASTERIOLib.LEADRasterIOClass
+        Dim strFileName As String = ""
         On Error GoTo ErrorHandler
 
         var = commonDialog.ShowAcquireImage(WIA.WiaDeviceType.UnspecifiedDeviceType, WIA.WiaImageIntent.UnspecifiedIntent, WIA.WiaImageBias.MaximizeQuality, "{00000000-0000-0000-0000-000000000000}", True, True, False)
         If Not var Is Nothing Then
             ' GetTempFileName creates the file, so it is removed first and SaveFile writes to a
             ' path that does not yet exist.
-            Dim strFileName As String = System.IO.Path.GetTempFileName()
+            strFileName = System.IO.Path.GetTempFileName()
             Kill(strFileName)
             var.SaveFile(strFileName)
             Dim Success As Integer = IO.Load(lpicImage.Raster, strFileName, 24, 1, 1)
@@ -107,6 +108,7 @@ ErrorHandler:
 
 ErrorHandler:
         Canceled = True
+        If System.IO.File.Exists(strFileName) Then Kill(strFileName)
         PCStitchError(Err, "")
         Me.Hide()
     End Sub

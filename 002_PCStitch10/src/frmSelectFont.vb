@@ -8,9 +8,8 @@ Public Class frmSelectFont
     Dim FontSamples(0 To 200) As Bitmap
 
     ''' <summary>
-    ''' Each list row drawn also paints its own sample into picPreview, so the preview shows
-    ''' whichever row was drawn last. Drawing through CreateGraphics is not kept, and a repaint of
-    ''' picPreview clears it.
+    ''' The focused row of the open list also paints its own sample into picPreview. Drawing through
+    ''' CreateGraphics is not kept, and a repaint of picPreview clears it.
     ''' </summary>
     Private Sub cmbStitchedFont_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cmbStitchedFont.DrawItem
         Dim objGraphics As Graphics
@@ -32,17 +31,19 @@ Public Class frmSelectFont
                 If (e.State And DrawItemState.Focus) <> 0 Then
                     Dim ForeBrush As SolidBrush = New SolidBrush(SystemColors.Highlight)
                     objGraphics.FillRectangle(ForeBrush, objRect.X, objRect.Y, objRect.Width, objRect.Height)
+                    ForeBrush.Dispose()
+                    picGraphics.DrawImage(FontSamples(e.Index), New Point(1, 1))
                 Else
                     objGraphics.FillRectangle(Brushes.White, objRect.X, objRect.Y, objRect.Width, objRect.Height)
                 End If
                 objGraphics.DrawString(strItem, objFont, Brushes.Black, objRect.X, objRect.Top)
                 objRect.X = objRect.X + 100
-                picGraphics.DrawImage(FontSamples(e.Index), New Point(1, 1))
             Else
                 objGraphics.FillRectangle(Brushes.White, objRect.X, objRect.Y, objRect.Width, objRect.Height)
                 objGraphics.DrawString(strItem, objFont, Brushes.Black, objRect.X, objRect.Top)
             End If
         End If
+        picGraphics.Dispose()
     End Sub
 
     Private Sub frmSelectFont_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -81,9 +82,9 @@ Public Class frmSelectFont
                 cmbStitchedFont.Items.Add(varFileName)
                 Samplepath = GetStitchedFontPath() & System.IO.Path.DirectorySeparatorChar & varFileName & ".JPG"
 
-                ' Each .STF needs a .JPG with the same base name in the font folder. The Bitmap
-                ' constructor throws if it is missing.
-                FontSamples(i) = New Bitmap(Samplepath)
+                ' Each .STF needs a .JPG with the same base name in the font folder. Reading it
+                ' throws if it is missing. Only its bytes are kept, so Save Images can write it.
+                FontSamples(i) = New Bitmap(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(Samplepath)))
                 i = i + 1
                 If varFileName.ToUpper = strFont Then cmbStitchedFont.SelectedIndex = cmbStitchedFont.Items.Count - 1
                 varString = Dir()

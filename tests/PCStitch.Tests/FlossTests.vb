@@ -165,6 +165,8 @@ Public Class FlossTests
         Assert.That(System.IO.File.Exists(ListFile("AAA")), [Is].False)
         Assert.That(Lists.GetColorList("AAA"), [Is].Null)
         Assert.That(Ctl(Of ComboBox)(f, "cmbFlossList").Text, [Is].EqualTo("Zeta Floss"))
-        f.Close()
+        DialogDriver.Answer(Sub() DialogDriver.Click(f, "Delete List"), Sub(m As Form) DialogDriver.Click(m, "Yes"))
+        Assert.That(Ctl(Of ComboBox)(f, "cmbFlossList").Items.Count, [Is].EqualTo(0))
+        Assert.That(Sub() f.Close(), Throws.Nothing, "closing with every list deleted")
     End Sub
 End Class
