@@ -151,6 +151,7 @@ Public Class ExportTests
         Assert.That(Exporter(f).AreaToExport, [Is].EqualTo(New Rectangle(0, 0, 20, 10)))
         f.Close()
         PCStitch_10.Security.PCStitchMode = PCStitch_10.Security.PCStitchModeType.PatternViewer
+        SetOpt(PCStitch_10.PCStitchOptions.PCSOption.Export_DPI, 600) ' saved in PRO mode, not listed here
         f = Open(MakePattern("Area"), New Rectangle(4, 2, 6, 3))
         Assert.That(f.TabControl1.TabPages.Contains(f.tpOptions) Or f.TabControl1.TabPages.Contains(f.tpOverlay) Or f.cmbBGColor.Visible, [Is].False, "PRO controls hidden")
         f.btnPreview.PerformClick()

@@ -38,9 +38,14 @@ Public Class FontTests
                                     Dim cmb As ComboBox = CType(d.Controls("cmbStitchedFont"), ComboBox)
                                     lItems.AddRange(cmb.Items.Cast(Of String)())
                                     lFirst = cmb.Text
+                                    System.IO.File.WriteAllText(System.IO.Path.Combine(lDir, "Alpha.JPG"), "stale")
+                                    DialogDriver.Answer(Sub() DialogDriver.Click(d, "Save Images"), Sub(m As Form) DialogDriver.Click(m, "OK"))
                                     cmb.SelectedIndex = cmb.Items.IndexOf("Beta")
                                     DialogDriver.Click(d, "OK")
                                 End Sub)
+            Using lSaved As New Bitmap(System.IO.Path.Combine(lDir, "Alpha.JPG"))
+                Assert.That(lSaved.Size, [Is].EqualTo(New Size(95, 33)), "Save Images writes each sample back to its file")
+            End Using
             Assert.That(lItems, [Is].EquivalentTo({"Alpha", "Beta"}))
             Assert.That(lFirst, [Is].Not.Empty, "with no run and no default font, the first font is preselected")
             Assert.That(PCStitch_10.Main.gActivePattern.ActiveTextRun.StitchedFontFileNameWithoutExtension, [Is].EqualTo("Beta"))
