@@ -281,7 +281,7 @@ Partial Public Class frmExport
     Private Sub UpdateExportFields()
         Dim li As Integer
         li = GetComboValue(Me.cmbDPI)
-        ' An empty DPI box (a saved PRO-only DPI outside PRO mode, or cleared text) keeps the last DPI.
+        ' An empty DPI box (a PRO-only DPI saved before, or cleared text) keeps the last DPI.
         If li > 0 Then lExport.DPI = li
         ' With overlap off, all four shades are sent as 0. SaveDefaultSettings still stores the
         ' combo values, so they return next time.
