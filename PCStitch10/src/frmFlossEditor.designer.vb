@@ -38,7 +38,7 @@ Partial Class frmFlossEditor
         Me.btnEditFloss = New System.Windows.Forms.Button
         Me.btnOK = New System.Windows.Forms.Button
         Me.HelpProvider1 = New System.Windows.Forms.HelpProvider
-        Me.ucAvList = New PCStitch_10.ucAailList
+        Me.ucAvList = New PCStitch_10.ucAvailList
         Me.SuspendLayout()
         '
         'cmbFlossList
@@ -188,6 +188,6 @@ Partial Class frmFlossEditor
     Friend WithEvents btnAddFloss As System.Windows.Forms.Button
     Friend WithEvents btnEditFloss As System.Windows.Forms.Button
     Friend WithEvents btnOK As System.Windows.Forms.Button
-    Friend WithEvents ucAvList As PCStitch_10.ucAailList
+    Friend WithEvents ucAvList As PCStitch_10.ucAvailList
     Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
 End Class

@@ -6,7 +6,7 @@ Public Class pnlAvailList
     Inherits UserControl
 
     Private lblTitle As New Label
-    Private ucAvList As New ucAailList
+    Private ucAvList As New ucAvailList
 
     Public Sub New()
         ucAvList.Dock = DockStyle.Fill

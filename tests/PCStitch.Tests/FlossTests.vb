@@ -110,7 +110,7 @@ Public Class FlossTests
     End Sub
 
     <Test> Public Sub SortsByIDDescriptionAndColour()
-        Dim uc As New PCStitch_10.ucAailList With {.theColorList = Lists.GetColorList("AAA")}
+        Dim uc As New PCStitch_10.ucAvailList With {.theColorList = Lists.GetColorList("AAA")}
         Dim lGot As New List(Of String)
         Using cmb As New ComboBox
             For i As Integer = 0 To 2
@@ -142,7 +142,7 @@ Public Class FlossTests
         Dim lBefore() As String = System.IO.File.ReadAllLines(ListFile("AAA"))
         Dim f As New PCStitch_10.frmFlossEditor
         f.Show()
-        Dim uc As PCStitch_10.ucAailList = Ctl(Of PCStitch_10.ucAailList)(f, "ucAvList")
+        Dim uc As PCStitch_10.ucAvailList = Ctl(Of PCStitch_10.ucAvailList)(f, "ucAvList")
         Dim lDown As System.Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance)
         lDown.Invoke(uc, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
         Assert.That(uc.SelectedIndex, [Is].EqualTo(0))

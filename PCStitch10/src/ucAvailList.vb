@@ -2,7 +2,7 @@
 ''' Draws theColorList as cells: ListStyle 0 colour only, 1 colour and ID, 2 colour, ID and
 ''' description (one per row). A click selects (SelectedIndex is set before MouseDown is raised).
 ''' </summary>
-Public Class ucAailList
+Public Class ucAvailList
     Inherits UserControl
 
     Public SelectedIndex As Integer = -1
