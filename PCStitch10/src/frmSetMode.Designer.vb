@@ -25,7 +25,7 @@ Partial Class frmSetMode
         Me.optPV = New System.Windows.Forms.RadioButton
         Me.optPro = New System.Windows.Forms.RadioButton
         Me.Label1 = New System.Windows.Forms.Label
-        Me.blnClose = New System.Windows.Forms.Button
+        Me.btnClose = New System.Windows.Forms.Button
         Me.optUnknown = New System.Windows.Forms.RadioButton
         Me.SuspendLayout()
         '
@@ -60,15 +60,15 @@ Partial Class frmSetMode
         Me.Label1.TabIndex = 2
         Me.Label1.Text = "Select Version of PCStitch to Run"
         '
-        'blnClose
+        'btnClose
         '
-        Me.blnClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.blnClose.Location = New System.Drawing.Point(91, 141)
-        Me.blnClose.Name = "blnClose"
-        Me.blnClose.Size = New System.Drawing.Size(75, 23)
-        Me.blnClose.TabIndex = 3
-        Me.blnClose.Text = "Continue"
-        Me.blnClose.UseVisualStyleBackColor = True
+        Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnClose.Location = New System.Drawing.Point(91, 141)
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Size = New System.Drawing.Size(75, 23)
+        Me.btnClose.TabIndex = 3
+        Me.btnClose.Text = "Continue"
+        Me.btnClose.UseVisualStyleBackColor = True
         '
         'optUnknown
         '
@@ -83,13 +83,13 @@ Partial Class frmSetMode
         '
         'frmSetMode
         '
-        Me.AcceptButton = Me.blnClose
+        Me.AcceptButton = Me.btnClose
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.CancelButton = Me.blnClose
+        Me.CancelButton = Me.btnClose
         Me.ClientSize = New System.Drawing.Size(257, 187)
         Me.Controls.Add(Me.optUnknown)
-        Me.Controls.Add(Me.blnClose)
+        Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.optPro)
         Me.Controls.Add(Me.optPV)
@@ -104,6 +104,6 @@ Partial Class frmSetMode
     Friend WithEvents optPV As System.Windows.Forms.RadioButton
     Friend WithEvents optPro As System.Windows.Forms.RadioButton
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents blnClose As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents optUnknown As System.Windows.Forms.RadioButton
 End Class

@@ -1,6 +1,6 @@
 Public Class frmSetMode
     ''' <summary>
-    ''' Holds a PCStitchModeType value. It is set only in blnClose_Click, which Enter and Escape
+    ''' Holds a PCStitchModeType value. It is set only in btnClose_Click, which Enter and Escape
     ''' also trigger.
     ''' </summary>
     Public SelectedMode As Integer
@@ -14,7 +14,7 @@ Public Class frmSetMode
         PCSSkinFormVisibleChange(Me)
     End Sub
 
-    Private Sub blnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles blnClose.Click
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         If optPro.Checked = True Then
             SelectedMode = Security.PCStitchModeType.PRO
         ElseIf optPV.Checked Then

@@ -91,7 +91,7 @@ Public Class CoreTests
             DialogDriver.Answer(Sub() lItem.PerformClick(),
                 Sub(f As Form)
                     CType(f.Controls.Find(If(lMode = PCStitch_10.Security.PCStitchModeType.PRO, "optPro", "optPV"), True)(0), RadioButton).Checked = True
-                    CType(f.Controls.Find("blnClose", True)(0), Button).PerformClick()
+                    CType(f.Controls.Find("btnClose", True)(0), Button).PerformClick()
                 End Sub)
             Assert.That(PCStitch_10.Security.PCStitchMode, [Is].EqualTo(lMode))
         Next
