@@ -8,7 +8,7 @@ Public Class MRColorDialog
     Public Sub New()
         MyBase.New()
         Dim strColors As String, astrColors As String(), i As Integer
-        Dim aintQueuedColors() As Integer
+        Dim aintColors() As Integer
 
         strColors = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.CustomColors).theString
 
@@ -19,13 +19,13 @@ Public Class MRColorDialog
             ' entries. CInt throws on any piece that is not a number, which aborts construction.
             astrColors = Split(strColors, "|")
             ' The array is sized to the upper bound of the pieces, giving one slot per piece.
-            ReDim aintQueuedColors(astrColors.GetUpperBound(0))
+            ReDim aintColors(astrColors.GetUpperBound(0))
 
             For i = 0 To astrColors.GetUpperBound(0)
-                aintQueuedColors(i) = CInt(astrColors(i))
+                aintColors(i) = CInt(astrColors(i))
             Next
 
-            CustomColors = aintQueuedColors
+            CustomColors = aintColors
         End If
     End Sub
 

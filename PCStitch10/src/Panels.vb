@@ -19,7 +19,7 @@ Module Panels
         p = theDockPanel.FindPane(CInt(thePane))
 
         If (p IsNot Nothing) Then
-            If (CType(p, XtremeDockingPane.IPane).Closed) = True Then
+            If p.Closed = True Then
                 blnRetVal = False
             Else
                 blnRetVal = True
@@ -35,14 +35,14 @@ Module Panels
     ''' </summary>
     Public Sub BuildProPanels(ByVal blnForceReset As Boolean)
         Dim theDockPanel As AxDockingPane = PCStitchExecute.MainPanels()
-        Dim thePalette As AxCommandBars = PCStitchExecute.MainCommandBars()
+        Dim theCommandBars As AxCommandBars = PCStitchExecute.MainCommandBars()
         Dim theImages As AxImageManager = PCStitchExecute.MainImages()
 
-        Dim theFrm As Control
-        For Each theFrm In Main.gfrmMainForm.Controls
-            If theFrm.[GetType]() Is GetType(MdiClient) Then
+        Dim theCtrl As Control
+        For Each theCtrl In Main.gfrmMainForm.Controls
+            If theCtrl.GetType() Is GetType(MdiClient) Then
                 ' Initialize MDI Client area to create docking region
-                theDockPanel.SetMDIClient(theFrm.Handle.ToInt32())
+                theDockPanel.SetMDIClient(theCtrl.Handle.ToInt32())
             End If
         Next
 
@@ -221,7 +221,7 @@ Module Panels
         theInstrPane.Close()
         theLibraryPane.Close()
 
-        theDockPanel.SetCommandBars(thePalette.GetDispatch())
+        theDockPanel.SetCommandBars(theCommandBars.GetDispatch())
         theDockPanel.ScaleMode = XTPScaleMode.xtpPaneScalePercent
 
         theDockPanel.Options.ShowDockingContextStickers = _

@@ -80,10 +80,6 @@ Namespace XtremeDockingPane
         Public FloatingFrameCaption As String = ""
     End Class
 
-    Public Interface IPane
-        ReadOnly Property Closed As Boolean
-    End Interface
-
     Public Class PaneSize
         Public Sub SetSize(ByVal width As Integer, ByVal height As Integer)
         End Sub
@@ -91,7 +87,6 @@ Namespace XtremeDockingPane
 
     ''' <summary>A pane's state: closed, hidden (Hide), selected, attached to another pane.</summary>
     Public Class Pane
-        Implements IPane
         Public Id, IconId As Integer
         Public Title As String = ""
         Public Hidden As Boolean
@@ -99,7 +94,7 @@ Namespace XtremeDockingPane
         Friend mClosed, mSelected As Boolean
         Friend mAttachedTo As Pane
 
-        Public ReadOnly Property Closed As Boolean Implements IPane.Closed
+        Public ReadOnly Property Closed As Boolean
             Get
                 Return mClosed
             End Get
