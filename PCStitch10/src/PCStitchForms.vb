@@ -294,24 +294,21 @@ Module PCStitchForms
         ' down to their leaf controls.
         Dim i As Integer
         Dim aPanel As System.Windows.Forms.Panel
-        Dim cctrl1 As System.Windows.Forms.Control
-        Dim cctrl2 As System.Windows.Forms.Control
-        Dim cctrl3 As System.Windows.Forms.Control
-        Dim cctrl4 As System.Windows.Forms.Control
+        Dim cctrl As System.Windows.Forms.Control
         Dim iSelected As Integer
 
         ' Branch order matters here: the first matching type wins, so a control type that is also
         ' a Panel or other container must be tested before the more general branch.
         If TypeOf ctrl Is System.Windows.Forms.TabControl Then
 
-            lskin.ApplyWindow(CType(ctrl, System.Windows.Forms.TabControl).Handle.ToInt32)
+            lskin.ApplyWindow(ctrl.Handle.ToInt32)
             iSelected = CType(ctrl, System.Windows.Forms.TabControl).SelectedIndex
 
             For i = 0 To CType(ctrl, System.Windows.Forms.TabControl).TabPages.Count - 1
                 ' Only the selected page is skinned here; PCSSkinTabPageChange skins whichever
                 ' page becomes selected later. When SelectedIndex is -1 no page matches.
                 If i = iSelected Then
-                    Call PCSSkinTabPage(lskin, CType(ctrl, System.Windows.Forms.TabControl).TabPages(i), CType(ctrl, System.Windows.Forms.TabControl).BackColor)
+                    Call PCSSkinTabPage(lskin, CType(ctrl, System.Windows.Forms.TabControl).TabPages(i), ctrl.BackColor)
                 End If
             Next
 
@@ -325,12 +322,12 @@ Module PCStitchForms
 
         ElseIf TypeOf ctrl Is System.Windows.Forms.Panel Then
 
-            lskin.ApplyWindow(CType(ctrl, System.Windows.Forms.Panel).Handle.ToInt32)
+            lskin.ApplyWindow(ctrl.Handle.ToInt32)
             ' The panel takes the colour of its container, and its children then receive that same
             ' colour, so one colour passes down through nested panels.
-            CType(ctrl, System.Windows.Forms.Panel).BackColor = ContainerColor
-            For Each cctrl1 In CType(ctrl, System.Windows.Forms.Panel).Controls
-                Call PCSSkinCheckControl(lskin, cctrl1, CType(ctrl, System.Windows.Forms.Panel).BackColor)
+            ctrl.BackColor = ContainerColor
+            For Each cctrl In ctrl.Controls
+                Call PCSSkinCheckControl(lskin, cctrl, ctrl.BackColor)
             Next
 
         ElseIf TypeOf ctrl Is System.Windows.Forms.SplitContainer Then
@@ -339,40 +336,40 @@ Module PCStitchForms
             ' current colour, not ContainerColor.
             lskin.ApplyWindow(CType(ctrl, System.Windows.Forms.SplitContainer).Panel1.Handle.ToInt32)
             lskin.ApplyWindow(CType(ctrl, System.Windows.Forms.SplitContainer).Panel2.Handle.ToInt32)
-            For Each cctrl2 In CType(ctrl, System.Windows.Forms.SplitContainer).Panel1.Controls
-                Call PCSSkinCheckControl(lskin, cctrl2, CType(ctrl, System.Windows.Forms.SplitContainer).Panel1.BackColor)
+            For Each cctrl In CType(ctrl, System.Windows.Forms.SplitContainer).Panel1.Controls
+                Call PCSSkinCheckControl(lskin, cctrl, CType(ctrl, System.Windows.Forms.SplitContainer).Panel1.BackColor)
             Next
 
-            For Each cctrl3 In CType(ctrl, System.Windows.Forms.SplitContainer).Panel2.Controls
-                Call PCSSkinCheckControl(lskin, cctrl3, CType(ctrl, System.Windows.Forms.SplitContainer).Panel2.BackColor)
+            For Each cctrl In CType(ctrl, System.Windows.Forms.SplitContainer).Panel2.Controls
+                Call PCSSkinCheckControl(lskin, cctrl, CType(ctrl, System.Windows.Forms.SplitContainer).Panel2.BackColor)
             Next
 
         ElseIf TypeOf ctrl Is System.Windows.Forms.GroupBox Then
 
             ' The group box's own colour is left unchanged and passed on to its children.
-            lskin.ApplyWindow(CType(ctrl, System.Windows.Forms.GroupBox).Handle.ToInt32)
-            For Each cctrl4 In CType(ctrl, System.Windows.Forms.GroupBox).Controls
-                Call PCSSkinCheckControl(lskin, cctrl4, CType(ctrl, System.Windows.Forms.GroupBox).BackColor)
+            lskin.ApplyWindow(ctrl.Handle.ToInt32)
+            For Each cctrl In ctrl.Controls
+                Call PCSSkinCheckControl(lskin, cctrl, ctrl.BackColor)
             Next
 
         ElseIf TypeOf ctrl Is System.Windows.Forms.Label Then
 
             CType(ctrl, System.Windows.Forms.Label).FlatStyle = Windows.Forms.FlatStyle.System
-            CType(ctrl, System.Windows.Forms.Label).BackColor = ContainerColor
+            ctrl.BackColor = ContainerColor
 
         ElseIf TypeOf ctrl Is System.Windows.Forms.Button Then
 
             ' FlatStyle.System hands drawing to the operating system, which does not show Image or
             ' BackgroundImage, so buttons with a picture are left unstyled and unskinned.
-            If CType(ctrl, System.Windows.Forms.Button).BackgroundImage Is Nothing And _
+            If ctrl.BackgroundImage Is Nothing And _
             CType(ctrl, System.Windows.Forms.Button).Image Is Nothing Then
                 CType(ctrl, System.Windows.Forms.Button).FlatStyle = Windows.Forms.FlatStyle.System
-                lskin.ApplyWindow(CType(ctrl, System.Windows.Forms.Button).Handle.ToInt32)
+                lskin.ApplyWindow(ctrl.Handle.ToInt32)
             End If
 
         ElseIf TypeOf ctrl Is System.Windows.Forms.ComboBox Then
 
-            lskin.ApplyWindow(CType(ctrl, System.Windows.Forms.ComboBox).Handle.ToInt32)
+            lskin.ApplyWindow(ctrl.Handle.ToInt32)
 
         End If
 
