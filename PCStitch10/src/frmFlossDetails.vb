@@ -67,9 +67,9 @@ Public Class frmFlossDetails
     End Sub
 
     Public Sub UpdateColorLabels()
-        lblR.Text = "R: " & CType(pictheColor.BackColor.R, String)
-        lblG.Text = "G: " & CType(pictheColor.BackColor.G, String)
-        lblB.Text = "B: " & CType(pictheColor.BackColor.B, String)
+        lblR.Text = "R: " & pictheColor.BackColor.R
+        lblG.Text = "G: " & pictheColor.BackColor.G
+        lblB.Text = "B: " & pictheColor.BackColor.B
     End Sub 'UpdateColorLabels
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
