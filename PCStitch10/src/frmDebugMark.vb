@@ -70,9 +70,7 @@ Public Class frmDebugMark
         Dim thePrintDoc As New PrintDocument
         Dim thePrintDlg As New PrintDialog
         thePrintDlg.Document = thePrintDoc
-        Dim temp As DialogResult
-        temp = ShowPCSDialog(thePrintDlg)
-        If (temp <> Windows.Forms.DialogResult.OK) Then
+        If (ShowPCSDialog(thePrintDlg) <> Windows.Forms.DialogResult.OK) Then
             thePrintDlg.Dispose()
             Exit Sub
         End If
@@ -106,7 +104,6 @@ Public Class frmDebugMark
         Dim afont As aStitchedFont = Nothing
 
         Dim thefilename As String
-        Dim [lib] As aLibrary = Nothing
 
         ' Dir with a pattern starts the search and Dir() continues it, returning "" when there are
         ' no more matches. It returns bare names, so the folder is prefixed.
@@ -212,7 +209,6 @@ Public Class frmDebugMark
     Private Sub OpenDistOrder(ByVal SFID As Integer, ByVal intOrderNumber As Integer)
         Dim docHWnd As IntPtr
         Dim ws As String
-        Dim stTempstring As String
         ws = SFID.ToString & "|" & intOrderNumber.ToString
         Dim cdt As CopyData
         Try
@@ -225,19 +221,17 @@ Public Class frmDebugMark
             End If
 
             Dim procId As Integer
-            Dim tid As Integer
 
-            tid = GetWindowThreadProcessId(docHWnd, procId)
+            GetWindowThreadProcessId(docHWnd, procId)
             ' Brings the receiving process forward before the message is sent.
             AppActivate(procId)
 
             If ws <> "" Then
-                stTempstring = ws
-                cdt.lpData = Marshal.StringToHGlobalAnsi(stTempstring)
+                cdt.lpData = Marshal.StringToHGlobalAnsi(ws)
                 ' cbData counts characters, which equals bytes only because the ANSI text is
                 ' digits and "|". For 2 and 121355 the text "2|121355" sends 8 bytes, with no
                 ' terminating null counted.
-                cdt.cbData = stTempstring.Length
+                cdt.cbData = ws.Length
                 SendMessage(docHWnd, WM_COPYDATA, IntPtr.Zero, cdt)
                 ' Freed only after SendMessage returns, because WM_COPYDATA data is valid only
                 ' while the receiver handles the message.
