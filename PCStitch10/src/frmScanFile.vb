@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports PCStitchFuncs
+Imports PCStitch_10.PCStitchFuncs
 Public Class frmScanFile
     Inherits System.Windows.Forms.Form
     ''' <summary>
@@ -83,21 +83,20 @@ ErrorHandler:
     End Sub
 
     Public Sub ScanWIAFile()
-        Dim DeviceMan As New WIA.DeviceManagerClass()
         Dim commonDialog As WIA.CommonDialogClass = New WIA.CommonDialogClass()
-        Dim var As WIA.ImageFile
+        Dim scannedImage As WIA.ImageFile
         Dim IO As New LTRASTERIOLib.LEADRasterIOClass
         Dim strFileName As String = ""
         On Error GoTo ErrorHandler
 
-        var = commonDialog.ShowAcquireImage(WIA.WiaDeviceType.UnspecifiedDeviceType, WIA.WiaImageIntent.UnspecifiedIntent, WIA.WiaImageBias.MaximizeQuality, "{00000000-0000-0000-0000-000000000000}", True, True, False)
-        If Not var Is Nothing Then
+        scannedImage = commonDialog.ShowAcquireImage(WIA.WiaDeviceType.UnspecifiedDeviceType, WIA.WiaImageIntent.UnspecifiedIntent, WIA.WiaImageBias.MaximizeQuality, "{00000000-0000-0000-0000-000000000000}", True, True, False)
+        If Not scannedImage Is Nothing Then
             ' GetTempFileName creates the file, so it is removed first and SaveFile writes to a
             ' path that does not yet exist.
             strFileName = System.IO.Path.GetTempFileName()
             Kill(strFileName)
-            var.SaveFile(strFileName)
-            Dim Success As Integer = IO.Load(lpicImage.Raster, strFileName, 24, 1, 1)
+            scannedImage.SaveFile(strFileName)
+            IO.Load(lpicImage.Raster, strFileName, 24, 1, 1)
             Kill(strFileName)
         Else
             ' Nothing returned means the WIA dialog was closed without scanning.

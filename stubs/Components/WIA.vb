@@ -21,9 +21,6 @@ Namespace WIA
         MaximizeQuality
     End Enum
 
-    Public Class DeviceManagerClass
-    End Class
-
     Public Class CommonDialogClass
         Public Function ShowAcquireImage(ByVal deviceType As WiaDeviceType, ByVal intent As WiaImageIntent, ByVal bias As WiaImageBias, ByVal formatID As String, ByVal alwaysSelectDevice As Boolean, ByVal useCommonUI As Boolean, ByVal cancelError As Boolean) As ImageFile
             Dim lPath As String = ScannerSetting.PictureFile()
