@@ -104,8 +104,7 @@ Partial Public Class frmExport
                     Me.Location = New System.Drawing.Point(lLeft, lTop)
                 End If
                 If lWidth > 0 And lHeight > 0 Then
-                    Dim lSize As New Size(lWidth, lHeight)
-                    Me.Size = lSize
+                    Me.Size = New Size(lWidth, lHeight)
                 End If
                 Me.WindowState = FormWindowState.Normal
         End Select
@@ -145,21 +144,20 @@ Partial Public Class frmExport
         'Load SDA combo
         Me.cmbSDA.Items.Clear()
         ' These keys are cast straight to aPattern.StitchesRenderAs in UpdateExportFields and
-        ' stored as options, so they must stay equal to that enum's values. The list order is only
-        ' the display order.
-        Me.cmbSDA.Items.Add(New PCSComboItem(1, Language.CLang("Solid Blocks")))
-        Me.cmbSDA.Items.Add(New PCSComboItem(2, Language.CLang("Symbols")))
-        Me.cmbSDA.Items.Add(New PCSComboItem(3, Language.CLang("Virtual Stitches")))
-        Me.cmbSDA.Items.Add(New PCSComboItem(7, Language.CLang("Blocks & Symbols")))
-        Me.cmbSDA.Items.Add(New PCSComboItem(5, Language.CLang("Stitches")))
+        ' stored as options. The list order is only the display order.
+        Me.cmbSDA.Items.Add(New PCSComboItem(aPattern.StitchesRenderAs.SolidBlocks, Language.CLang("Solid Blocks")))
+        Me.cmbSDA.Items.Add(New PCSComboItem(aPattern.StitchesRenderAs.Symbols, Language.CLang("Symbols")))
+        Me.cmbSDA.Items.Add(New PCSComboItem(aPattern.StitchesRenderAs.VirtualStitches, Language.CLang("Virtual Stitches")))
+        Me.cmbSDA.Items.Add(New PCSComboItem(aPattern.StitchesRenderAs.BlocksAndSymbols, Language.CLang("Blocks & Symbols")))
+        Me.cmbSDA.Items.Add(New PCSComboItem(aPattern.StitchesRenderAs.Stitches, Language.CLang("Stitches")))
         'Load LDA combo
         Me.cmbLDA.Items.Clear()
-        ' The same rule as the SDA list applies here, with aPattern.LinesRenderAs.
-        Me.cmbLDA.Items.Add(New PCSComboItem(2, Language.CLang("Symbol Colors (no style)")))
-        Me.cmbLDA.Items.Add(New PCSComboItem(1, Language.CLang("Symbol Colors (w/ style)")))
-        Me.cmbLDA.Items.Add(New PCSComboItem(4, Language.CLang("Floss Colors (no style)")))
-        Me.cmbLDA.Items.Add(New PCSComboItem(3, Language.CLang("Floss Colors (w/ style)")))
-        Me.cmbLDA.Items.Add(New PCSComboItem(5, Language.CLang("None")))
+        ' The same holds here, with aPattern.LinesRenderAs.
+        Me.cmbLDA.Items.Add(New PCSComboItem(aPattern.LinesRenderAs.SymbolColorsNoStyle, Language.CLang("Symbol Colors (no style)")))
+        Me.cmbLDA.Items.Add(New PCSComboItem(aPattern.LinesRenderAs.SymbolColorsWithStyle, Language.CLang("Symbol Colors (w/ style)")))
+        Me.cmbLDA.Items.Add(New PCSComboItem(aPattern.LinesRenderAs.FlossColorsNoStyle, Language.CLang("Floss Colors (no style)")))
+        Me.cmbLDA.Items.Add(New PCSComboItem(aPattern.LinesRenderAs.FlossColorsWithStyle, Language.CLang("Floss Colors (w/ style)")))
+        Me.cmbLDA.Items.Add(New PCSComboItem(aPattern.LinesRenderAs.None, Language.CLang("None")))
         'Load DPI combo
         Me.cmbDPI.Items.Clear()
         Me.cmbDPI.Items.Add(New PCSComboItem(72, "72"))
