@@ -1,6 +1,6 @@
 ''' <summary>
-''' Issue 4: panes, skin colours, colour dialog, mode and OS version through the program's own
-''' code; then the option rules and the demo check.
+''' Panes, skin colours, colour dialog, mode and OS version through the program's own code; then
+''' the option rules and the demo check.
 ''' </summary>
 Public Class CoreTests
     Private Shared Function MainForm() As frmMain

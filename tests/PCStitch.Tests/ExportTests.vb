@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 5: Export image and Save Legend through frmExport's own code, then the rules they rest on.
+''' Export image and Save Legend through frmExport's own code, then the rules they rest on.
 ''' </summary>
 <NonParallelizable>
 Public Class ExportTests

@@ -1,7 +1,7 @@
 ''' <summary>
-''' Issue 6: the floss editor job through frmFlossEditor's own handlers, then the rules: the
-''' details dialog's empty checks, sorting, LoadCombo, revert on No, deleting a list. The lists
-''' live in a temporary folder named by the FlossListPath option.
+''' The floss editor job through frmFlossEditor's own handlers, then the rules: the details
+''' dialog's empty checks, sorting, LoadCombo, revert on No, deleting a list. The lists live in a
+''' temporary folder named by the FlossListPath option.
 ''' </summary>
 <NonParallelizable>
 Public Class FlossTests

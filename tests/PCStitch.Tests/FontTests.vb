@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 7: Select Font, a stitched font's file, and the Debug form's pattern buttons.
+''' Select Font, a stitched font's file, and the Debug form's pattern buttons.
 ''' </summary>
 Public Class FontTests
 

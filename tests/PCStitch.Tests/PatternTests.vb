@@ -1,6 +1,6 @@
 ''' <summary>
-''' Issue 5: the pattern model, opening a pattern file, the pattern window's selection and File >
-''' Export's hand-over; issue 9: the IsShareable rules.
+''' The pattern model, opening a pattern file, the pattern window's selection and File > Export's
+''' hand-over; the IsShareable rules.
 ''' </summary>
 Public Class PatternTests
 

@@ -1,4 +1,4 @@
-''' <summary>Scan Image (issue 8) through frmScanFile's own code and the scanner stand-ins.</summary>
+''' <summary>Scan Image through frmScanFile's own code and the scanner stand-ins.</summary>
 <NonParallelizable>
 Public Class ScanTests
     Private Const ScannerSetting As String = "PCS_SCANNER_IMAGE"

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Issue 2: the program's own start builds the main window, its tool panes, the Available Colors
-''' panel and the menu, and opens the pattern named on the command line.
+''' The program's own start builds the main window, its tool panes, the Available Colors panel and
+''' the menu, and opens the pattern named on the command line.
 ''' </summary>
 Public Class StartTests
     <Test> Public Sub StartBuildsMainWindowPanesPanelMenuAndOpensThePattern()

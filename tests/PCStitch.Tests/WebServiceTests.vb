@@ -1,6 +1,6 @@
 ''' <summary>
-''' Issue 9: the web-service client against the stand-in server (started in-process on a free
-''' loopback port), User Group > Browse through frmPatternSelector, and Share's demo check.
+''' The web-service client against the stand-in server (started in-process on a free loopback
+''' port), User Group > Browse through frmPatternSelector, and Share's demo check.
 ''' </summary>
 Public Class WebServiceTests
 
